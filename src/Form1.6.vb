@@ -100,6 +100,40 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' 1 where one dart can score the value: 0 to 20, 25, 50, a double 2-40 or a triple 3-60;
+    ''' else 0.
+    ''' </summary>
+    Function wertpruefen(ByVal dart As Short) As Short
+        wertpruefen = 0
+        If dart >= 0 And dart <= 20 Or dart = 25 Or dart = 50 Then wertpruefen = 1
+        If wertdoublepruefen(dart) = 1 Or werttriplepruefen(dart) = 1 Then wertpruefen = 1
+    End Function
+
+    ''' <summary>
+    ''' 1 for a double (2, 4, ... 40) or the bull's eye (50), else 0.
+    ''' </summary>
+    Function wertdoublepruefen(ByVal dart As Short) As Short
+        wertdoublepruefen = 0
+        If dart >= 2 And dart <= 40 And dart Mod 2 = 0 Or dart = 50 Then wertdoublepruefen = 1
+    End Function
+
+    ''' <summary>
+    ''' 1 for a triple (3, 6, ... 60), else 0.
+    ''' </summary>
+    Function werttriplepruefen(ByVal dart As Short) As Short
+        werttriplepruefen = 0
+        If dart >= 3 And dart <= 60 And dart Mod 3 = 0 Then werttriplepruefen = 1
+    End Function
+
+    ''' <summary>
+    ''' Plays wav\&lt;Punkte&gt;.wav beside the program for a scored turn. The base directory is
+    ''' the program's folder also where a test host loads the form.
+    ''' </summary>
+    Sub wavabspielen(ByVal Punkte As Short)
+        My.Computer.Audio.Play(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "wav", Punkte & ".wav"))
+    End Sub
+
     Private Sub RadioButton5_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.CheckedChanged
         ' The mode can be chosen only before the game starts. 3 is master out, 2 double out, 1
         ' straight out.

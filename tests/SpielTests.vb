@@ -1,0 +1,114 @@
+' Mono's WinForms is not thread-safe: one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Plays through the shown window: darts typed into the boxes, the form's own buttons clicked.
+''' </summary>
+Public Class SpielTests
+    Implements IDisposable
+
+    Private ReadOnly f As New WindowsApplication1.Form1
+
+    Public Sub New()
+        f.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        f.Dispose()
+    End Sub
+
+    ' Types up to three darts into player n's boxes (player 1: TextBox7-9) and clicks his button.
+    Private Sub Wurf(n As Integer, ParamArray darts As String())
+        For i = 0 To 2
+            Steuerelement(Of TextBox)("TextBox" & (4 + 3 * n + i)).Text = If(i < darts.Length, darts(i), "")
+        Next
+        Steuerelement(Of Button)("Button" & n).PerformClick()
+    End Sub
+
+    Private Function Steuerelement(Of T As Control)(name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub Start_ZeigtEinSpiel501DoubleOut()
+        For n = 1 To 6
+            Assert.Equal("501", Steuerelement(Of Label)("Label" & n).Text)
+        Next
+        Assert.True(f.RadioButton1.Checked)
+        Assert.True(f.RadioButton4.Checked)
+        Assert.Equal("Vorschlag" & vbCr & "Double out", f.Button13.Text)
+        Assert.False(f.Label20.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Wurf_ZiehtDieDartsVomRestAb()
+        Wurf(1, "t20", "T20", "t20")
+        Assert.Equal("321", f.Label1.Text)
+        Assert.Equal("", f.TextBox7.Text)
+        Wurf(2, "b", "BE", "d20")
+        Assert.Equal("386", f.Label2.Text)
+        Wurf(3, "20")
+        Assert.Equal("481", f.Label3.Text)
+    End Sub
+
+    <Fact>
+    Public Sub FalscheEingaben_WerdenMarkiertUndNichtGezaehlt()
+        Wurf(1, "t25", "x", "d21")
+        Assert.Equal("t25 Falsch", f.TextBox7.Text)
+        Assert.Equal("x ERR", f.TextBox8.Text)
+        Assert.Equal("d21 Falsch", f.TextBox9.Text)
+        Assert.Equal("501", f.Label1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Ueberworfen_LaesstDenRestStehen()
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "t20")
+        Assert.Equal("überworfen", f.TextBox7.Text)
+        Assert.Equal("141", f.Label1.Text)
+        ' A rest of 1 cannot be finished on a double.
+        Wurf(1, "t20", "t20", "20")
+        Assert.Equal("überworfen", f.TextBox7.Text)
+        Assert.Equal("141", f.Label1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub DoubleOut_BeendetNurAufEinemDoppel()
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "21")
+        Assert.Equal("überworfen", f.TextBox7.Text)
+        Assert.Equal("141", f.Label1.Text)
+        Wurf(1, "t20", "t19", "d12")
+        Assert.Equal("0", f.Label1.Text)
+        Assert.Equal("Winner", f.TextBox7.Text)
+        Wurf(2, "t20", "t20", "t20")
+        Wurf(2, "t20", "t20", "t20")
+        Wurf(2, "t20", "t19", "d12")
+        Assert.Equal("Zweiter", f.TextBox10.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Vorschlag_ZeigtDenWegFuerDenRest()
+        f.Button8.PerformClick()
+        Assert.Equal("Nicht möglich", f.Label13.Text)
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t19", "d17")
+        f.Button8.PerformClick()
+        Assert.Equal("Rest 170   Mögliche Double out:" & vbCr & "T20 T20 BE", f.Label13.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Wurf_SpieltSeinenKlang()
+        ' The file that stubs/asound.conf routes the sound device to.
+        Dim roh = "/tmp/darts-sound.raw"
+        IO.File.Delete(roh)
+        Wurf(1, "t20", "t20", "t20")
+        Dim bis = Date.Now.AddSeconds(5)
+        Do Until (IO.File.Exists(roh) AndAlso New IO.FileInfo(roh).Length > 0) Or Date.Now > bis
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.True(IO.File.Exists(roh) AndAlso New IO.FileInfo(roh).Length > 0)
+    End Sub
+End Class
