@@ -181,6 +181,27 @@ Partial Public Class Form1
         End If
     End Sub
 
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
+        ' Like the out rule, the start value can be chosen only before the game starts.
+        If spielstart = 0 Then
+            startwert = 501 : Label1.Text = startwert : Label2.Text = startwert : Label3.Text = startwert
+            Label4.Text = startwert : Label5.Text = startwert : Label6.Text = startwert
+        Else
+            If startwert = 501 Then RadioButton1.Checked = True
+            If startwert = 301 Then RadioButton2.Checked = True
+        End If
+    End Sub
+
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
+        If spielstart = 0 Then
+            startwert = 301 : Label1.Text = startwert : Label2.Text = startwert : Label3.Text = startwert
+            Label4.Text = startwert : Label5.Text = startwert : Label6.Text = startwert
+        Else
+            If startwert = 501 Then RadioButton1.Checked = True
+            If startwert = 301 Then RadioButton2.Checked = True
+        End If
+    End Sub
+
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         ' This block has to run before the double-out and straight-out checks. Its Else writes
         ' "Nicht möglich" for every mode except 3, and the later blocks overwrite that for modes 2

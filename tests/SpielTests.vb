@@ -58,6 +58,10 @@ Public Class SpielTests
         Assert.Equal("x ERR", f.TextBox8.Text)
         Assert.Equal("d21 Falsch", f.TextBox9.Text)
         Assert.Equal("501", f.Label1.Text)
+        ' The refused darts were not counted: this is the first turn, so the hint shows.
+        Wurf(1, "t20", "t20", "t20")
+        Assert.Equal("321", f.Label1.Text)
+        Assert.True(f.Label15.Visible)
     End Sub
 
     <Fact>
@@ -100,6 +104,60 @@ Public Class SpielTests
     End Sub
 
     <Fact>
+    Public Sub MasterOut_BeendetAufDreifachUndBleibtNachDemStart()
+        f.RadioButton5.PerformClick()
+        Assert.Equal("Vorschlag" & vbCr & "Master out", f.Button8.Text)
+        Assert.Equal("Vorschlag" & vbCr & "Master out", f.Button13.Text)
+        f.RadioButton2.PerformClick()
+        Wurf(1, "t20", "t20", "t20")
+        f.RadioButton4.PerformClick()
+        Assert.True(f.RadioButton5.Checked)
+        Assert.Equal("Vorschlag" & vbCr & "Master out", f.Button8.Text)
+        f.Button8.PerformClick()
+        Assert.StartsWith("Rest 121   Mögliche Master out:", f.Label13.Text)
+        Wurf(1, "t20", "t20", "1")
+        Assert.Equal("überworfen", f.TextBox7.Text)
+        Wurf(1, "t20", "d20", "21")
+        Assert.Equal("Winner", f.TextBox7.Text)
+    End Sub
+
+    <Fact>
+    Public Sub StraightOut_BeendetAufEinfach()
+        f.RadioButton3.PerformClick()
+        f.RadioButton2.PerformClick()
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "1")
+        Assert.Equal("Winner", f.TextBox7.Text)
+        f.Button8.PerformClick()
+        Assert.StartsWith("Ihr spielt Straight out", f.Label13.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Dreida_ZeigtDenSchnittJedesWerfersBeimFinish()
+        Wurf(2, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(1, "t20", "t20", "1")
+        ' Finished with the first dart of the fourth turn: ten darts, not twelve.
+        Wurf(1, "d10")
+        Assert.Equal("3DA  150.3", f.Label7.Text)
+        Assert.Equal("3DA  180", f.Label8.Text)
+        Assert.Equal("", f.Label9.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Hinweis_ZeigtSichNurSolangeEinNeunDarterMoeglichIst()
+        Wurf(1, "t20", "t20", "t20")
+        Assert.True(f.Label15.Visible)
+        Wurf(3, "t20", "t20", "20")
+        Assert.False(f.Label17.Visible)
+        Wurf(1, "t20", "t20", "t20")
+        Assert.True(f.Label15.Visible)
+        Wurf(1, "1")
+        Assert.False(f.Label15.Visible)
+    End Sub
+
+    <Fact>
     Public Sub Wurf_SpieltSeinenKlang()
         ' The file that stubs/asound.conf routes the sound device to.
         Dim roh = "/tmp/darts-sound.raw"
@@ -110,5 +168,18 @@ Public Class SpielTests
             Threading.Thread.Sleep(100)
         Loop
         Assert.True(IO.File.Exists(roh) AndAlso New IO.FileInfo(roh).Length > 0)
+    End Sub
+
+    <Fact>
+    Public Sub Startwert301_GiltNurVorDemErstenWurf()
+        f.RadioButton2.PerformClick()
+        For n = 1 To 6
+            Assert.Equal("301", Steuerelement(Of Label)("Label" & n).Text)
+        Next
+        Wurf(1, "t20", "t20", "t20")
+        Assert.Equal("121", f.Label1.Text)
+        f.RadioButton1.PerformClick()
+        Assert.True(f.RadioButton2.Checked)
+        Assert.Equal("301", f.Label2.Text)
     End Sub
 End Class
