@@ -182,4 +182,15 @@ Public Class SpielTests
         Assert.True(f.RadioButton2.Checked)
         Assert.Equal("301", f.Label2.Text)
     End Sub
+
+    <Fact>
+    Public Sub Spieler6_WirftUndBeendet()
+        Wurf(6, "t20", "t20", "t20")
+        Assert.Equal("321", f.Label6.Text)
+        Assert.True(f.Label20.Visible)
+        Wurf(6, "t20", "t20", "t20")
+        Wurf(6, "t20", "t19", "d12")
+        Assert.Equal("Winner", f.TextBox22.Text)
+        Assert.Equal("3DA  167", f.Label12.Text)
+    End Sub
 End Class
