@@ -306,6 +306,13 @@ Partial Public Class Form1
         End If
     End Sub
 
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        ' Dreida sets the names and the averages that both save routines read, so it runs first.
+        Dreida()
+        speichernWuerfe()
+        speichern3DA()
+    End Sub
+
     ''' <summary>
     ''' Appends this game's darts for each player who threw to "&lt;name&gt;_Darts.txt" in
     ''' DartDaten. Players with no darts are skipped.

@@ -193,4 +193,44 @@ Public Class SpielTests
         Assert.Equal("Winner", f.TextBox22.Text)
         Assert.Equal("3DA  167", f.Label12.Text)
     End Sub
+
+    <Fact>
+    Public Sub Speichern_HaengtDartsUndSchnittJedesWerfersAn()
+        Dim ordner = IO.Path.Combine(Application.StartupPath, "DartDaten")
+        Dim dateien = {"TestAnna_Darts.txt", "TestAnna_3DA.txt", "TestBernd_Darts.txt", "TestBernd_3DA.txt", "TestCarl_Darts.txt", "TestCarl_3DA.txt"}
+        For Each d In dateien
+            IO.File.Delete(IO.Path.Combine(ordner, d))
+        Next
+        Try
+            f.TextBox1.Text = "TestAnna" : f.TextBox2.Text = "TestBernd" : f.TextBox3.Text = "TestCarl"
+            Wurf(2, "t20", "t20")
+            Wurf(1, "t20", "t20", "t20")
+            Wurf(1, "t20", "t20", "t20")
+            Wurf(1, "t20", "t19", "d12")
+            f.Button7.PerformClick()
+            f.Button7.PerformClick()
+
+            Dim anna = IO.File.ReadAllLines(IO.Path.Combine(ordner, "TestAnna_Darts.txt"))
+            Assert.Equal("TestAnna", anna(0))
+            Assert.True(Date.TryParse(anna(1), Nothing))
+            Assert.Equal({"60", "60", "60", "---", "60", "60", "60", "---", "60", "57", "24", "---", ""}, anna.Skip(2).Take(13))
+            Assert.Equal(1, anna.Count(Function(z) z = "TestAnna"))
+            Assert.Equal(anna.Length, 2 * 14 + 1)
+            Dim bernd = IO.File.ReadAllLines(IO.Path.Combine(ordner, "TestBernd_Darts.txt"))
+            Assert.Equal({"TestBernd", "60", "60", "0", "---", ""}, bernd.Take(7).Where(Function(z, i) i <> 1))
+
+            Dim schnitt = IO.File.ReadAllLines(IO.Path.Combine(ordner, "TestAnna_3DA.txt"))
+            Assert.Equal(4, schnitt.Length)
+            Assert.Equal("3 Dart Average", schnitt(0))
+            Assert.Equal(vbTab & "TestAnna", schnitt(1))
+            Assert.EndsWith(vbTab & "167", schnitt(3))
+            Assert.EndsWith(vbTab & "120", IO.File.ReadAllLines(IO.Path.Combine(ordner, "TestBernd_3DA.txt"))(2))
+            Assert.False(IO.File.Exists(IO.Path.Combine(ordner, "TestCarl_Darts.txt")))
+            Assert.False(IO.File.Exists(IO.Path.Combine(ordner, "TestCarl_3DA.txt")))
+        Finally
+            For Each d In dateien
+                IO.File.Delete(IO.Path.Combine(ordner, d))
+            Next
+        End Try
+    End Sub
 End Class
