@@ -310,7 +310,7 @@ Partial Public Class Form1
                                     Label16.Visible = False 'label16 unsichtbar
                             End Select
                         End If
-                    Else : Label15.Visible = False
+                    Else : Label16.Visible = False
                     End If
                 End If
 

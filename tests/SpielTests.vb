@@ -233,4 +233,14 @@ Public Class SpielTests
             Next
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Hinweis_Spieler2VerstecktNichtDenVonSpieler1()
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(2, "t20")
+        Wurf(1, "t20", "t20", "t20")
+        Wurf(2, "t20")
+        Assert.True(f.Label15.Visible)
+        Assert.False(f.Label16.Visible)
+    End Sub
 End Class
