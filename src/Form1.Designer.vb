@@ -164,7 +164,7 @@ Partial Public Class Form1
         Me.Label15.Location = New System.Drawing.Point(12, 266)
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(155, 20)
-        Me.Label15.Text = "Perfektes Leg möglich!"
+        Me.Label15.Text = "Perfektes Leg noch möglich"
         Me.Label15.Visible = False
         '
         'TextBox2
@@ -232,7 +232,7 @@ Partial Public Class Form1
         Me.Label16.Location = New System.Drawing.Point(175, 266)
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(155, 20)
-        Me.Label16.Text = "Perfektes Leg möglich!"
+        Me.Label16.Text = "Perfektes Leg noch möglich"
         Me.Label16.Visible = False
         '
         'TextBox3
@@ -300,7 +300,7 @@ Partial Public Class Form1
         Me.Label17.Location = New System.Drawing.Point(338, 266)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(155, 20)
-        Me.Label17.Text = "Perfektes Leg möglich!"
+        Me.Label17.Text = "Perfektes Leg noch möglich"
         Me.Label17.Visible = False
         '
         'TextBox4
@@ -368,7 +368,7 @@ Partial Public Class Form1
         Me.Label18.Location = New System.Drawing.Point(501, 266)
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(155, 20)
-        Me.Label18.Text = "Perfektes Leg möglich!"
+        Me.Label18.Text = "Perfektes Leg noch möglich"
         Me.Label18.Visible = False
         '
         'TextBox5
@@ -436,7 +436,7 @@ Partial Public Class Form1
         Me.Label19.Location = New System.Drawing.Point(664, 266)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(155, 20)
-        Me.Label19.Text = "Perfektes Leg möglich!"
+        Me.Label19.Text = "Perfektes Leg noch möglich"
         Me.Label19.Visible = False
         '
         'TextBox6
@@ -504,7 +504,7 @@ Partial Public Class Form1
         Me.Label20.Location = New System.Drawing.Point(827, 266)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(155, 20)
-        Me.Label20.Text = "Perfektes Leg möglich!"
+        Me.Label20.Text = "Perfektes Leg noch möglich"
         Me.Label20.Visible = False
         '
         'GroupBox1
