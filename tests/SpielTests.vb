@@ -93,14 +93,38 @@ Public Class SpielTests
         Assert.Equal("Zweiter", f.TextBox10.Text)
     End Sub
 
-    <Fact>
-    Public Sub Vorschlag_ZeigtDenWegFuerDenRest()
+    <Theory>
+    <InlineData(False), InlineData(True)>
+    Public Sub Vorschlag_ZeigtDenWegFuerDenRest(master As Boolean)
+        If master Then f.RadioButton5.PerformClick()
         f.Button8.PerformClick()
         Assert.Equal("Nicht möglich", f.Label13.Text)
         Wurf(1, "t20", "t20", "t20")
         Wurf(1, "t20", "t19", "d17")
         f.Button8.PerformClick()
-        Assert.Equal("Rest 170   Mögliche Double out:" & vbCr & "T20 T20 BE", f.Label13.Text)
+        Assert.Equal("Rest 170   Mögliche " & If(master, "Master", "Double") & " out:" & vbCr & "T20 T20 BE", f.Label13.Text)
+        ' Down through 157 ... 52: each route shown adds up to the rest and ends on a field that
+        ' may finish.
+        For Each dart In {"13", "6", "3", "15", "t16", "4", "7", "2", "4", "3", "4", "9"}
+            Wurf(1, dart)
+            f.Button8.PerformClick()
+            For Each weg In f.Label13.Text.Split(ControlChars.Cr).Skip(1)
+                Dim felder = weg.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+                Dim summe = 0
+                For Each feld In felder
+                    If feld = "BE" Or feld = "B" Then
+                        summe += If(feld = "BE", 50, 25)
+                    Else
+                        Dim zahl = CInt(feld.TrimStart("T"c, "D"c))
+                        Assert.InRange(zahl, 1, 20)
+                        summe += zahl * If(feld(0) = "T"c, 3, If(feld(0) = "D"c, 2, 1))
+                    End If
+                Next
+                Assert.Equal(CInt(f.Label1.Text), summe)
+                Dim letztes = felder.Last()
+                Assert.True(letztes = "BE" Or letztes(0) = "D"c Or master And letztes(0) = "T"c, weg)
+            Next
+        Next
     End Sub
 
     <Fact>
