@@ -1,9 +1,9 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Dim dart21 As Short
-    Dim dart22 As Short
-    Dim dart23 As Short
+    Dim dart21 As Integer
+    Dim dart22 As Integer
+    Dim dart23 As Integer
     Dim WuerfeS2 As Short
 
     'Arraywerte

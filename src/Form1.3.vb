@@ -1,7 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Dim dart31 As Int16, dart32 As Int16, dart33 As Int16
+    Dim dart31 As Integer, dart32 As Integer, dart33 As Integer
     Dim WuerfeS3 As Int16
 
     Friend WithEvents Label3 As System.Windows.Forms.Label
@@ -54,7 +54,7 @@ Partial Public Class Form1
         ' thrown.
         If IsNumeric(TextBox13.Text) Or tdOk Then
 
-            If tdOk = False Then dart31 = CShort(TextBox13.Text)
+            If tdOk = False Then dart31 = CInt(TextBox13.Text)
 
             wertsub = wertpruefen(dart31)
 
@@ -102,7 +102,7 @@ Partial Public Class Form1
 
         If IsNumeric(TextBox14.Text) Or tdOk Then
 
-            If tdOk = False Then dart32 = CShort(TextBox14.Text)
+            If tdOk = False Then dart32 = CInt(TextBox14.Text)
 
             wertsub = wertpruefen(dart32)
 
@@ -148,7 +148,7 @@ Partial Public Class Form1
 
         If IsNumeric(TextBox15.Text) Or tdOk Then
 
-            If tdOk = False Then dart33 = CShort(TextBox15.Text)
+            If tdOk = False Then dart33 = CInt(TextBox15.Text)
 
             wertsub = wertpruefen(dart33)
 

@@ -5,9 +5,9 @@ Partial Public Class Form1
     ''' doubleout 2 requires a double finish, and 3 accepts a triple or a double. The same value is
     ''' the smallest remainder allowed without a bust.
     ''' </summary>
-    Dim dart41 As Short
-    Dim dart42 As Short
-    Dim dart43 As Short
+    Dim dart41 As Integer
+    Dim dart42 As Integer
+    Dim dart43 As Integer
     Dim WuerfeS4 As Short
 
     Friend WithEvents Label4 As System.Windows.Forms.Label

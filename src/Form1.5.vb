@@ -1,9 +1,9 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Dim dart51 As Short
-    Dim dart52 As Short
-    Dim dart53 As Short
+    Dim dart51 As Integer
+    Dim dart52 As Integer
+    Dim dart53 As Integer
     Dim WuerfeS5 As Short
 
     Friend WithEvents Label5 As System.Windows.Forms.Label

@@ -104,7 +104,7 @@ Partial Public Class Form1
     ''' 1 where one dart can score the value: 0 to 20, 25, 50, a double 2-40 or a triple 3-60;
     ''' else 0.
     ''' </summary>
-    Function wertpruefen(ByVal dart As Short) As Short
+    Function wertpruefen(ByVal dart As Integer) As Short
         wertpruefen = 0
         If dart >= 0 And dart <= 20 Or dart = 25 Or dart = 50 Then wertpruefen = 1
         If wertdoublepruefen(dart) = 1 Or werttriplepruefen(dart) = 1 Then wertpruefen = 1
@@ -113,7 +113,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' 1 for a double (2, 4, ... 40) or the bull's eye (50), else 0.
     ''' </summary>
-    Function wertdoublepruefen(ByVal dart As Short) As Short
+    Function wertdoublepruefen(ByVal dart As Integer) As Short
         wertdoublepruefen = 0
         If dart >= 2 And dart <= 40 And dart Mod 2 = 0 Or dart = 50 Then wertdoublepruefen = 1
     End Function
@@ -121,7 +121,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' 1 for a triple (3, 6, ... 60), else 0.
     ''' </summary>
-    Function werttriplepruefen(ByVal dart As Short) As Short
+    Function werttriplepruefen(ByVal dart As Integer) As Short
         werttriplepruefen = 0
         If dart >= 3 And dart <= 60 And dart Mod 3 = 0 Then werttriplepruefen = 1
     End Function

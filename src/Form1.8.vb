@@ -1,9 +1,9 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Dim dart61 As Short
-    Dim dart62 As Short
-    Dim dart63 As Short
+    Dim dart61 As Integer
+    Dim dart62 As Integer
+    Dim dart63 As Integer
 
     ''' <summary>
     ''' Scores one three-dart turn for player 6, whose remaining score is in Label6, as the

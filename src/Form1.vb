@@ -3,9 +3,9 @@ Partial Public Class Form1
 
     Dim spielstart As Short
     Dim startwert As Short
-    Dim dart11 As Short
-    Dim dart12 As Short
-    Dim dart13 As Short
+    Dim dart11 As Integer
+    Dim dart12 As Integer
+    Dim dart13 As Integer
     Dim WuerfeS1 As Short
     Dim wertok As Short
     Dim wertsub As Single
@@ -68,7 +68,7 @@ Partial Public Class Form1
 
         If IsNumeric(TextBox7.Text) Or tdOk = True Then
             If tdOk = False Then
-                ' The plain number goes from text to Short by implicit conversion.
+                ' The plain number goes from text to Integer by implicit conversion.
                 dart11 = TextBox7.Text
             End If
 

@@ -58,6 +58,13 @@ Public Class SpielTests
         Assert.Equal("x ERR", f.TextBox8.Text)
         Assert.Equal("d21 Falsch", f.TextBox9.Text)
         Assert.Equal("501", f.Label1.Text)
+        ' Numbers too big for a dart are refused too, not a crash, for every player.
+        For n = 1 To 6
+            Wurf(n, "99999", "t20000", "d99999")
+            Assert.Equal("99999 Falsch", Steuerelement(Of TextBox)("TextBox" & (4 + 3 * n)).Text)
+            Assert.Equal("d99999 Falsch", Steuerelement(Of TextBox)("TextBox" & (6 + 3 * n)).Text)
+            Assert.Equal("501", Steuerelement(Of Label)("Label" & n).Text)
+        Next
         ' The refused darts were not counted: this is the first turn, so the hint shows.
         Wurf(1, "t20", "t20", "t20")
         Assert.Equal("321", f.Label1.Text)
