@@ -172,7 +172,7 @@ Partial Public Class Form1
             ' remainder of 0 takes the finish path.
             If Label2.Text - dart21 - dart22 - dart23 = 0 Then ' wenn restpunkte -dart1 -dart2 -dart3 = 0
                 ' Each nonzero dart overwrites wertok, so only the last nonzero dart decides the
-                ' finish. For "20", "D10", "" only dart22 is checked. With a doubleout other than
+                ' finish. For "20", "D10", "" only dart22 decides. With a doubleout other than
                 ' 2 or 3, wertok stays 1 and any dart may finish.
                 If dart21 <> 0 And doubleout = 2 Then ' doubleout = 2
                     wertok = wertdoublepruefen(dart21) 'wertok = funktion wertdoublepruefen(dart1)
@@ -185,6 +185,8 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart21) 'wertok = funktion wertdoublepruefen(dart1)
                     End If
                 End If
+                ' A plain number up to 20 is a single, which finishes neither double nor master out.
+                If dart21 <> 0 And doubleout > 1 And dart21 < 21 And IsNumeric(TextBox10.Text) Then wertok = 0
                 If dart22 <> 0 And doubleout = 2 Then 'sonst wenn doubleout = 2
                     wertok = wertdoublepruefen(dart22) 'wertok = funktion wertdoublepruefen(dart2)
                 End If
@@ -194,6 +196,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart22) 'wertok = funktion wertdoublepruefen(dart2)
                     End If ' ende
                 End If
+                If dart22 <> 0 And doubleout > 1 And dart22 < 21 And IsNumeric(TextBox11.Text) Then wertok = 0
                 If dart23 <> 0 And doubleout = 2 Then 'sonst wenn doubleout = 2
                     wertok = wertdoublepruefen(dart23) 'wertok = funktion wertdoublepruefen(dart3)
                 End If
@@ -203,6 +206,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart23) 'wertok = funktion wertdoublepruefen(dart3)
                     End If ' ende
                 End If
+                If dart23 <> 0 And doubleout > 1 And dart23 < 21 And IsNumeric(TextBox12.Text) Then wertok = 0
                 If wertok = 1 Then 'wenn wertok = 1
                     Label2.Text = Label2.Text - dart21 - dart22 - dart23 ' label2.text = label2.text - dart1 - dart2 - dart3
                     ' Empty boxes after the finishing dart are not thrown darts. Finishing with

@@ -190,6 +190,8 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart31)
                     End If
                 End If
+                ' A plain number up to 20 is a single, which finishes neither double nor master out.
+                If dart31 <> 0 And doubleout > 1 And dart31 < 21 And IsNumeric(TextBox13.Text) Then wertok = 0
 
                 If dart32 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart32)
@@ -200,6 +202,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart32)
                     End If
                 End If
+                If dart32 <> 0 And doubleout > 1 And dart32 < 21 And IsNumeric(TextBox14.Text) Then wertok = 0
 
                 If dart33 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart33)
@@ -210,6 +213,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart33)
                     End If
                 End If
+                If dart33 <> 0 And doubleout > 1 And dart33 < 21 And IsNumeric(TextBox15.Text) Then wertok = 0
 
 
                 If wertok = 1 Then

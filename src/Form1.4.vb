@@ -99,6 +99,8 @@ Partial Public Class Form1
                     wertok = werttriplepruefen(dart41)
                     If wertok = 0 Then wertok = wertdoublepruefen(dart41)
                 End If
+                ' A plain number up to 20 is a single, which finishes neither double nor master out.
+                If dart41 <> 0 And doubleout > 1 And dart41 < 21 And IsNumeric(TextBox16.Text) Then wertok = 0
 
                 If dart42 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart42)
@@ -107,6 +109,7 @@ Partial Public Class Form1
                     wertok = werttriplepruefen(dart42)
                     If wertok = 0 Then wertok = wertdoublepruefen(dart42)
                 End If
+                If dart42 <> 0 And doubleout > 1 And dart42 < 21 And IsNumeric(TextBox17.Text) Then wertok = 0
 
                 If dart43 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart43)
@@ -115,6 +118,7 @@ Partial Public Class Form1
                     wertok = werttriplepruefen(dart43)
                     If wertok = 0 Then wertok = wertdoublepruefen(dart43)
                 End If
+                If dart43 <> 0 And doubleout > 1 And dart43 < 21 And IsNumeric(TextBox18.Text) Then wertok = 0
 
                 If wertok = 1 Then
 

@@ -198,6 +198,8 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart51)
                     End If
                 End If
+                ' A plain number up to 20 is a single, which finishes neither double nor master out.
+                If dart51 <> 0 And doubleout > 1 And dart51 < 21 And IsNumeric(TextBox19.Text) Then wertok = 0
                 If dart52 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart52)
                 End If
@@ -207,6 +209,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart52)
                     End If
                 End If
+                If dart52 <> 0 And doubleout > 1 And dart52 < 21 And IsNumeric(TextBox20.Text) Then wertok = 0
                 If dart53 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart53)
                 End If
@@ -216,6 +219,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart53)
                     End If
                 End If
+                If dart53 <> 0 And doubleout > 1 And dart53 < 21 And IsNumeric(TextBox21.Text) Then wertok = 0
 
                 If wertok = 1 Then
                     Label5.Text = Label5.Text - dart51 - dart52 - dart53

@@ -172,6 +172,8 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart61)
                     End If
                 End If
+                ' A plain number up to 20 is a single, which finishes neither double nor master out.
+                If dart61 <> 0 And doubleout > 1 And dart61 < 21 And IsNumeric(TextBox22.Text) Then wertok = 0
                 If dart62 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart62)
                 End If
@@ -181,6 +183,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart62)
                     End If
                 End If
+                If dart62 <> 0 And doubleout > 1 And dart62 < 21 And IsNumeric(TextBox23.Text) Then wertok = 0
                 If dart63 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart63)
                 End If
@@ -190,6 +193,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart63)
                     End If
                 End If
+                If dart63 <> 0 And doubleout > 1 And dart63 < 21 And IsNumeric(TextBox24.Text) Then wertok = 0
 
                 If wertok = 1 Then
                     Label6.Text = Label6.Text - dart61 - dart62 - dart63

@@ -199,8 +199,8 @@ Partial Public Class Form1
             WuerfeS1 = WuerfeS1 + 3
             If Label1.Text - dart11 - dart12 - dart13 = 0 Then
                 ' Each nonzero dart overwrites wertok in turn, so the last dart that scored
-                ' decides whether the finish counts. The check gets the scored value, not the
-                ' letter typed.
+                ' decides whether the finish counts. The check gets the scored value, and a plain
+                ' number typed up to 20 counts as a single.
                 If dart11 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart11)
 
@@ -215,6 +215,8 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart11)
                     End If
                 End If
+                ' A plain number up to 20 is a single, which finishes neither double nor master out.
+                If dart11 <> 0 And doubleout > 1 And dart11 < 21 And IsNumeric(TextBox7.Text) Then wertok = 0
 
                 If dart12 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart12)
@@ -227,6 +229,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart12)
                     End If
                 End If
+                If dart12 <> 0 And doubleout > 1 And dart12 < 21 And IsNumeric(TextBox8.Text) Then wertok = 0
 
                 If dart13 <> 0 And doubleout = 2 Then
                     wertok = wertdoublepruefen(dart13)
@@ -239,6 +242,7 @@ Partial Public Class Form1
                         wertok = wertdoublepruefen(dart13)
                     End If
                 End If
+                If dart13 <> 0 And doubleout > 1 And dart13 < 21 And IsNumeric(TextBox9.Text) Then wertok = 0
 
                 If wertok = 1 Then
 

@@ -96,7 +96,12 @@ Public Class SpielTests
         Assert.Equal("Winner", f.TextBox7.Text)
         Wurf(2, "t20", "t20", "t20")
         Wurf(2, "t20", "t20", "t20")
-        Wurf(2, "t20", "t19", "d12")
+        Wurf(2, "t20", "t20", "1")
+        ' A plain 20 is the single field, not a double.
+        Wurf(2, "20")
+        Assert.Equal("überworfen", f.TextBox10.Text)
+        Assert.Equal("20", f.Label2.Text)
+        Wurf(2, "10", "d5")
         Assert.Equal("Zweiter", f.TextBox10.Text)
     End Sub
 
@@ -147,6 +152,8 @@ Public Class SpielTests
         f.Button8.PerformClick()
         Assert.StartsWith("Rest 121   Mögliche Master out:", f.Label13.Text)
         Wurf(1, "t20", "t20", "1")
+        Assert.Equal("überworfen", f.TextBox7.Text)
+        Wurf(1, "t20", "t15", "16")
         Assert.Equal("überworfen", f.TextBox7.Text)
         Wurf(1, "t20", "d20", "21")
         Assert.Equal("Winner", f.TextBox7.Text)
