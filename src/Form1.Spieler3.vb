@@ -2,7 +2,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Dim dart31 As Integer, dart32 As Integer, dart33 As Integer
-    Dim WuerfeS3 As Int16
+    Dim WuerfeS3 As Short
 
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
@@ -54,7 +54,7 @@ Partial Public Class Form1
         ' thrown.
         If IsNumeric(TextBox13.Text) Or tdOk Then
 
-            If tdOk = False Then dart31 = CInt(TextBox13.Text)
+            If tdOk = False Then dart31 = TextBox13.Text
 
             wertsub = wertpruefen(dart31)
 
@@ -102,7 +102,7 @@ Partial Public Class Form1
 
         If IsNumeric(TextBox14.Text) Or tdOk Then
 
-            If tdOk = False Then dart32 = CInt(TextBox14.Text)
+            If tdOk = False Then dart32 = TextBox14.Text
 
             wertsub = wertpruefen(dart32)
 
@@ -148,7 +148,7 @@ Partial Public Class Form1
 
         If IsNumeric(TextBox15.Text) Or tdOk Then
 
-            If tdOk = False Then dart33 = CInt(TextBox15.Text)
+            If tdOk = False Then dart33 = TextBox15.Text
 
             wertsub = wertpruefen(dart33)
 
@@ -169,12 +169,12 @@ Partial Public Class Form1
 
             ' Darts are stored only when all three boxes passed. WuerfeS3 counts stored darts, so
             ' the next free slot is one past it.
-            Wurfspeicher(3, WuerfeS3 + 1) = CStr(dart31)
-            Wurfspeicher(3, WuerfeS3 + 2) = CStr(dart32)
-            Wurfspeicher(3, WuerfeS3 + 3) = CStr(dart33)
+            Wurfspeicher(3, WuerfeS3 + 1) = dart31
+            Wurfspeicher(3, WuerfeS3 + 2) = dart32
+            Wurfspeicher(3, WuerfeS3 + 3) = dart33
             WuerfeS3 = WuerfeS3 + 3
 
-            If CDbl(Label3.Text) - dart31 - dart32 - dart33 = 0 Then
+            If Label3.Text - dart31 - dart32 - dart33 = 0 Then
                 'douboutcontrol
 
                 If dart31 <> 0 And doubleout = 2 Then
@@ -217,12 +217,12 @@ Partial Public Class Form1
 
 
                 If wertok = 1 Then
-                    Label3.Text = CDbl(Label3.Text) - dart31 - dart32 - dart33
+                    Label3.Text = Label3.Text - dart31 - dart32 - dart33
                     ' An empty second or third box means the turn ended early, so the dart count
                     ' drops back. A finish with the first dart adds 3 - 2 = 1.
                     If TextBox15.Text = "" Then WuerfeS3 = WuerfeS3 - 1
                     If TextBox14.Text = "" Then WuerfeS3 = WuerfeS3 - 1
-                    wavabspielen(CShort(dart31 + dart32 + dart33))
+                    wavabspielen(dart31 + dart32 + dart33)
                     ' Each finish advances Platz, so the next player to finish gets the next place
                     ' text.
                     Platz = Platz + 1
@@ -238,11 +238,11 @@ Partial Public Class Form1
                 ' A remainder below the out rule cannot be finished. With double out, 40 minus 20
                 ' and 19 leaves 1, which is a bust. With triple out a remainder of 2 still passes,
                 ' since a double can finish it.
-                If (CDbl(Label3.Text) - dart31 - dart32 - dart33 >= doubleout) Or (doubleout = 3 And CDbl(Label3.Text) - dart31 - dart32 - dart33 >= 2) Then
-                    wavabspielen(CShort(dart31 + dart32 + dart33))
-                    Label3.Text = CDbl(Label3.Text) - dart31 - dart32 - dart33
+                If (Label3.Text - dart31 - dart32 - dart33 >= doubleout) Or (doubleout = 3 And Label3.Text - dart31 - dart32 - dart33 >= 2) Then
+                    wavabspielen(dart31 + dart32 + dart33)
+                    Label3.Text = Label3.Text - dart31 - dart32 - dart33
                     TextBox13.Text = "" : TextBox14.Text = "" : TextBox15.Text = "" : wertok = 0
-                Else : If (CDbl(Label3.Text) - dart31 - dart32 - dart33 < doubleout) And CDbl(Label3.Text) - dart31 - dart32 - dart33 <> 0 Then
+                Else : If (Label3.Text - dart31 - dart32 - dart33 < doubleout) And Label3.Text - dart31 - dart32 - dart33 <> 0 Then
                         ' Overthrows are busts too: 32 left and 60 thrown gives -28. The score
                         ' stays as it was.
                         TextBox13.Text = "überworfen" : TextBox14.Text = "" : TextBox15.Text = "" : wertok = 0
@@ -252,7 +252,7 @@ Partial Public Class Form1
 
             Label13.Text = ""
 
-            If CDbl(Label3.Text) = 0 Then
+            If Label3.Text = 0 Then
                 Dreida()
             End If
 
@@ -262,7 +262,7 @@ Partial Public Class Form1
                 If WuerfeS3 = 3 Then
                     ' 350 is 180 + 170 and 360 is 180 + 180: the six-dart limits below plus one
                     ' more turn of three t20.
-                    If CDbl(Label3.Text) < 351 Or (CDbl(Label3.Text) < 361 And doubleout = 3) Then
+                    If Label3.Text < 351 Or (Label3.Text < 361 And doubleout = 3) Then
                         Label17.Visible = True
                     End If
 
@@ -271,7 +271,7 @@ Partial Public Class Form1
                     ' Below 171 the hint stays for double out, and below 181 for triple out. 170
                     ' is t20, t20, be (60 + 60 + 50), and 180 is three t20. The remainders listed
                     ' below switch it off.
-                    If CDbl(Label3.Text) < 171 Or (CDbl(Label3.Text) < 181 And doubleout = 3) Then
+                    If Label3.Text < 171 Or (Label3.Text < 181 And doubleout = 3) Then
 
                         If doubleout = 2 Then
                             Select Case Label3.Text
@@ -320,7 +320,7 @@ Partial Public Class Form1
                 End If
                 ' A leg not finished after nine darts hides the hint.
                 If WuerfeS3 = 9 Then
-                    If CDbl(Label3.Text) <> 0 Then
+                    If Label3.Text <> 0 Then
                         Label17.Visible = False
                     End If
                 End If
@@ -332,7 +332,7 @@ Partial Public Class Form1
 
                     ' With 301 the first turn already uses the one-turn limits, and after six
                     ' darts an unfinished leg hides the hint.
-                    If CDbl(Label3.Text) < 171 Or (CDbl(Label3.Text) < 181 And doubleout = 3) Then
+                    If Label3.Text < 171 Or (Label3.Text < 181 And doubleout = 3) Then
                         Label17.Visible = True
 
                         If doubleout = 2 Then
@@ -381,7 +381,7 @@ Partial Public Class Form1
                     End If
                 End If
                 If WuerfeS3 = 6 Then
-                    If CDbl(Label3.Text) <> 0 Then
+                    If Label3.Text <> 0 Then
                         Label17.Visible = False
                     End If
                 End If
