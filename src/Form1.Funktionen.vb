@@ -134,7 +134,7 @@ Partial Public Class Form1
         My.Computer.Audio.Play(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "wav", Punkte & ".wav"))
     End Sub
 
-    Private Sub RadioButton5_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.CheckedChanged
+    Private Sub RadioButton5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.CheckedChanged
         ' The mode can be chosen only before the game starts. 3 is master out, 2 double out, 1
         ' straight out.
         If spielstart = 0 Then
@@ -171,7 +171,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
+    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
         If spielstart = 0 Then
             doubleout = 1
         Else
@@ -479,7 +479,6 @@ Partial Public Class Form1
         Dim ja As Boolean
         Dim sFile As String
         If WuerfeS1 > 0 Then
-            wertsub = Wert3DA(1)
             sFile = Name1 & "_3DA.txt"
             SpielerFile = System.IO.Path.Combine(DartDaten, sFile)
             Try
@@ -490,7 +489,7 @@ Partial Public Class Form1
                     sw.WriteLine("3 Dart Average")
                     sw.WriteLine(vbTab & Name1)
                 End If
-                sw.WriteLine(DateTime.Now & vbTab & wertsub)
+                sw.WriteLine(DateTime.Now & vbTab & Wert3DA(1))
                 sw.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
