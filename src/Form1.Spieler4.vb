@@ -1,10 +1,6 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' doubleout 2 requires a double finish, and 3 accepts a triple or a double. The same value is
-    ''' the smallest remainder allowed without a bust.
-    ''' </summary>
     Dim dart41 As Integer
     Dim dart42 As Integer
     Dim dart43 As Integer

@@ -9,6 +9,10 @@ Partial Public Class Form1
     Dim WuerfeS1 As Short
     Dim wertok As Short
     Dim wertsub As Single
+    ''' <summary>
+    ''' doubleout 2 requires a double finish, and 3 accepts a triple or a double. The same value is
+    ''' the smallest remainder allowed without a bust, except that 3 also allows 2.
+    ''' </summary>
     Dim doubleout As Short
     Dim tdTest As String
     Dim tdOk As Boolean
